@@ -26,7 +26,7 @@ Public NotInheritable Class alteviaNV0701
     End Sub
 
     Private Shared Sub Init()
-        mTaxObjId = pbTaxObjId.Nevada
+        mTaxObjId = pbTaxObjId.NevadaNV
         mTaxObjName = "Nevada"
         mEffectiveDate = DateChange.ChangeDate("1-1-2007")
         mImplementationDate = DateChange.ChangeDate("1-1-2007")

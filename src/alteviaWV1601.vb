@@ -22,6 +22,16 @@ Partial Public NotInheritable Class alteviaWV1601
         Init()
     End Sub
 
+    Private Shared Sub Init()
+        mTaxObjId = pbTaxObjId.WestVirginiaWV
+        mTaxObjName = "West Virginia"
+        mEffectiveDate = ChangeDate("1-1-2016")
+        mImplementationDate = ChangeDate("1-1-2016")
+
+        InitWH()
+        InitOtherTaxes()
+    End Sub
+
     Private Shared Sub InitWH()
         Dim aTaxDef As alteviaTaxDefinition
         Dim aPrompt As alteviaPrompt

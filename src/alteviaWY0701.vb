@@ -20,7 +20,7 @@ Public NotInheritable Class alteviaWY0701
     End Sub
 
     Private Shared Sub Init()
-        mTaxObjId = pbTaxObjId.Wyoming
+        mTaxObjId = pbTaxObjId.WyomingWY
         mTaxObjName = "Wyoming"
         mEffectiveDate = ChangeDate("1-1-2007")
         mImplementationDate = ChangeDate("1-1-2007")

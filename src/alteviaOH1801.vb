@@ -1,0 +1,16 @@
+Public NotInheritable Class alteviaOH1801
+    Inherits alteviaTaxObject
+
+    Friend Sub New(ByVal IsDemo As Boolean)
+        mIsDemo = IsDemo
+        mDemoStatus = "N"
+
+        mTaxObjId = pbTaxObjId.OhioOH
+        mTaxObjName = "Ohio"
+        mEffectiveDate = ChangeDate("1-1-2018")
+        mImplementationDate = ChangeDate("1-1-2018")
+
+        InitEmpTaxes()
+        InitEmperTaxes()
+    End Sub
+End Class

@@ -1,0 +1,16 @@
+Public NotInheritable Class alteviaPR1501
+    Inherits alteviaTaxObject
+
+    Friend Sub New(ByVal IsDemo As Boolean)
+        mIsDemo = IsDemo
+        mDemoStatus = "N"
+
+        mTaxObjId = pbTaxObjId.PuertoRicoPR
+        mTaxObjName = "Puerto Rico"
+        mEffectiveDate = ChangeDate("1-1-2015")
+        mImplementationDate = ChangeDate("1-1-2015")
+
+        InitEmpTaxes()
+        InitEmperTaxes()
+    End Sub
+End Class

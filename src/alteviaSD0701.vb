@@ -1,0 +1,16 @@
+Public NotInheritable Class alteviaSD0701
+    Inherits alteviaTaxObject
+
+    Friend Sub New(ByVal IsDemo As Boolean)
+        mIsDemo = IsDemo
+        mDemoStatus = "N"
+
+        mTaxObjId = pbTaxObjId.SouthDakotaSD
+        mTaxObjName = "South Dakota"
+        mEffectiveDate = ChangeDate("1-1-2007")
+        mImplementationDate = ChangeDate("1-1-2007")
+
+        InitEmpTaxes()
+        InitEmperTaxes()
+    End Sub
+End Class

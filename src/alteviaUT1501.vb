@@ -1,0 +1,16 @@
+Public NotInheritable Class alteviaUT1501
+    Inherits alteviaTaxObject
+
+    Friend Sub New(ByVal IsDemo As Boolean)
+        mIsDemo = IsDemo
+        mDemoStatus = "N"
+
+        mTaxObjId = pbTaxObjId.UtahUT
+        mTaxObjName = "Utah"
+        mEffectiveDate = ChangeDate("1-1-2015")
+        mImplementationDate = ChangeDate("1-1-2015")
+
+        InitEmpTaxes()
+        InitEmperTaxes()
+    End Sub
+End Class

@@ -1,0 +1,16 @@
+Public NotInheritable Class alteviaVA1501
+    Inherits alteviaTaxObject
+
+    Friend Sub New(ByVal IsDemo As Boolean)
+        mIsDemo = IsDemo
+        mDemoStatus = "N"
+
+        mTaxObjId = pbTaxObjId.VirginiaVA
+        mTaxObjName = "Virginia"
+        mEffectiveDate = ChangeDate("1-1-2015")
+        mImplementationDate = ChangeDate("1-1-2015")
+
+        InitEmpTaxes()
+        InitEmperTaxes()
+    End Sub
+End Class
