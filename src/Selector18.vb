@@ -414,7 +414,7 @@ Public Overrides Function SelectByImplementationDate(ByVal ObjId As pbInterfaces
         ' date selector below, which returns NY1802.
         Case pbInterfaces2.pbTaxObjId.NewYorkNY
             If ImpDate < New Date(mCatalogYear, 3, 13) Then
-                Return New TaxCatalog18.alteviaMO1801(mDemo)
+                Return New TaxCatalog18.alteviaNY1801(mDemo)
             End If
         Case pbInterfaces2.pbTaxObjId.NewMexicoNM
             If ImpDate < New Date(mCatalogYear, 6, 6) Then
