@@ -258,7 +258,7 @@ Partial Public NotInheritable Class alteviaWV1601
             End If
             Exit Function
         End If
-        TaxDefCalcDesc = MyBase.TaxDefCalc(sd, TheTax)
+        TaxDefCalcDesc = MyBase.TaxDefCalcDesc(sd, TheTax)
     End Function
 
 End Class
