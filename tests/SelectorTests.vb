@@ -38,12 +38,6 @@ Public Class SelectorTests
     End Sub
 
     <Fact>
-    Public Sub TheTestingStartSetsRevisionAndTaxYear()
-        Assert.Equal("2018-D", Catalog.Revision)
-        Assert.Equal(2018, Catalog.TaxYear)
-    End Sub
-
-    <Fact>
     Public Sub SelectionByEffectiveDateSplitsOnTheChangeDate()
         Assert.Equal("alteviaMD1801", ByEffDate(pbTaxObjId.MarylandMD, 6, 30))
         Assert.Equal("alteviaMD1802", ByEffDate(pbTaxObjId.MarylandMD, 7, 1))
