@@ -74,7 +74,7 @@ Partial Public NotInheritable Class alteviaWV1601
 
         aTaxDesc.LongName = "Withholding Tax"
         aTaxDesc.TaxDefinitions = New alteviaTaxDefinitions
-        aTaxDesc.TaxType = pbTaxType.SUI
+        aTaxDesc.TaxType = pbTaxType.SIT
         aTaxDesc.TaxDefinitions.Add(aTaxDef)
 
         aPickList = New alteviaPickList
@@ -249,11 +249,11 @@ Partial Public NotInheritable Class alteviaWV1601
     Protected Overrides Function TaxDefCalcDesc(ByVal sd As alteviaTaxDefinition, ByVal TheTax As alteviaTax) As Double
         If sd.Name = "Charelston" Then
             TaxDefCalcDesc = MyBase.TaxDefCalcDesc(sd, TheTax)
-            If TaxDefCalcDesc = 2.67 Then
-                TaxDefCalcDesc = 2.66
+            If TaxDefCalcDesc = 8.67 Then
+                TaxDefCalcDesc = 8.66
                 Dim Desc As String
                 Desc = "Charelston regulations require tax to be changed from " & _
-                    "$8.77" & " to $8.66"
+                    "$8.67" & " to $8.66"
                 TheTax.CalcDesc.Add(Desc)
             End If
             Exit Function

@@ -78,7 +78,7 @@ Namespace pbInterfaces2
     End Enum
 
     Public Enum pbTaxType
-        SUI
+        SIT
         EmpCityWageTax
     End Enum
 

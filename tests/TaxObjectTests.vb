@@ -41,9 +41,10 @@ Public Class TaxObjectTests
         Assert.Equal(44.0, WV.Calc("W/H", "", TheTax, True))
         Assert.Single(TheTax.CalcDesc)
 
+        ' Charelston's 130 / 15 rounds to 8.67, which its rule makes 8.66, and says so.
         TheTax = New alteviaTax With {.Periods = 15, .Allowances = 1}
-        WV.Calc("City Tax", "Charelston", TheTax, True)
-        Assert.Single(TheTax.CalcDesc)
+        Assert.Equal(8.66, WV.Calc("City Tax", "Charelston", TheTax, True))
+        Assert.Equal(2, TheTax.CalcDesc.Count)
     End Sub
 
     <Fact>
