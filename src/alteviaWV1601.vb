@@ -251,10 +251,7 @@ Partial Public NotInheritable Class alteviaWV1601
             TaxDefCalcDesc = MyBase.TaxDefCalcDesc(sd, TheTax)
             If TaxDefCalcDesc = 8.67 Then
                 TaxDefCalcDesc = 8.66
-                Dim Desc As String
-                Desc = "Charelston regulations require tax to be changed from " & _
-                    "$8.67" & " to $8.66"
-                TheTax.CalcDesc.Add(Desc)
+                TheTax.CalcDesc.Add("Charelston regulations require tax to be changed from $8.67 to $8.66")
             End If
             Exit Function
         End If
