@@ -10,7 +10,7 @@ Imports System.Runtime.InteropServices
 Public NotInheritable Class Selector18
 Inherits TaxObjects.alteviaSelector
 '
-'WARNING -- Do no make any changes to this file, other than adding tax objects, unless you are
+'WARNING -- Do not make any changes to this file, other than adding tax objects, unless you are
 '           absolutely sure of what you are doing.
 '
 
